@@ -6,7 +6,8 @@ Imports Json.Net
 
 Public Class FrmAdmin
 
-    Private ServiceHost As String = "192.168.178.43"
+    ' The environment variable CYSATEC_SERVICE_HOST, where set, points the window at another host.
+    Private ServiceHost As String = If(Environment.GetEnvironmentVariable("CYSATEC_SERVICE_HOST"), "192.168.178.43")
     Private ServicePort As Integer = 8082
 
     Private DB As SortedDictionary(Of String, String)
