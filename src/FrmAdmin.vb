@@ -149,9 +149,13 @@ Public Class FrmAdmin
             ' The space beyond the first two columns stays fixed, and they share the rest in their
             ' saved ratio. Example: grid 477, columns 198+198, so other = 81. At grid 577 the base
             ' is 496 and each column becomes 248.
+            ' A resize without ResizeBegin (maximize, restore) counts as a whole resize of its own.
+            Dim singleResize As Boolean = Not FormResizing
+            FormResizing = True
             Dim calculationBase As Single = GridDB.Width - ColumnOtherWith
             GridDB.Columns(0).Width = CInt(calculationBase / ColumnsStartSize * ColumnKeyWith)
             GridDB.Columns(1).Width = CInt(calculationBase / ColumnsStartSize * ColumnValueWith)
+            If singleResize Then FrmAdmin_ResizeEnd(sender, e)
         End If
     End Sub
 
