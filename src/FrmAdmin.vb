@@ -65,7 +65,8 @@ Public Class FrmAdmin
     End Sub
 
     Private Sub GridDB_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles GridDB.CellContentClick
-        If e.ColumnIndex = 2 Then
+        ' A click on the column's header comes with row index -1.
+        If e.ColumnIndex = 2 AndAlso e.RowIndex >= 0 Then
             Dim key As String = GridDB.Rows(e.RowIndex).Cells(0).Value
             Dim value As String = GridDB.Rows(e.RowIndex).Cells(1).Value
             Dim transResult As DialogResult = MsgBoxEx("Datensatz löschen: " & key & "=" & value, MsgTypes.Question, Nothing, ButtonList.OkCancel, DefaultButtons.Button2, SoundTypes.None, Nothing)

@@ -89,6 +89,8 @@ Public Class FrmAdminTests
             Service.Data("a") = "1"
             Service.Data("b") = "2"
             Frm.CmdLoad.PerformClick()
+            ' A click on the column's header: .NET raises CellContentClick with row -1 (Mono does not).
+            Frm.GetType().GetMethod("GridDB_CellContentClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Frm, {Frm.GridDB, New DataGridViewCellEventArgs(2, -1)})
             ClickDelete(0)
             Assert.Equal("Datensatz löschen: a=1", Field(Boxes.Single(), "msgbox_text"))
             Assert.Equal({"b=2|Löschen"}, Rows())
