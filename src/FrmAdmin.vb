@@ -54,6 +54,8 @@ Public Class FrmAdmin
         Catch ex As Exception
             MsgBoxEx("Der CalmevioTinyWebDB-Service hat nicht korrkt geantwortet:" & vbCrLf & ex.Message, MsgTypes.Error, Nothing, ButtonList.OkOnly, DefaultButtons.Button1, SoundTypes.None, Nothing, True)
             Return
+        Finally
+            client.Dispose()
         End Try
 
         ' SortedDictionary lists the rows in key order.
