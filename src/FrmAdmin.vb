@@ -2,7 +2,7 @@ Imports System.Net
 Imports System.IO
 Imports System.Text
 Imports CysaTec.CalmevioExtendedMsgBox
-Imports Json.Net
+Imports Newtonsoft.Json
 
 Public Class FrmAdmin
 
@@ -59,7 +59,7 @@ Public Class FrmAdmin
         End Try
 
         ' SortedDictionary lists the rows in key order.
-        Dim Data = JsonNet.Deserialize(Of SortedDictionary(Of String, String))(a)
+        Dim Data = JsonConvert.DeserializeObject(Of SortedDictionary(Of String, String))(a)
         For Each Key In Data.Keys
             AddRow(Key, Data(Key))
         Next
