@@ -14,9 +14,9 @@ Public Class FrmAdmin
 
     Private LoadCompleted As Boolean = False
 
-    Private ColumnKeyWith As Integer
-    Private ColumnValueWith As Integer
-    Private ColumnOtherWith As Integer
+    Private ColumnKeyWidth As Integer
+    Private ColumnValueWidth As Integer
+    Private ColumnOtherWidth As Integer
     Private ColumnsStartSize As Integer
 
     Private FormResizing As Boolean = False
@@ -130,10 +130,10 @@ Public Class FrmAdmin
     End Sub
 
     Private Sub SaveGridDimensions()
-        ColumnKeyWith = GridDB.Columns(0).Width
-        ColumnValueWith = GridDB.Columns(1).Width
-        ColumnsStartSize = ColumnKeyWith + ColumnValueWith
-        ColumnOtherWith = GridDB.Width - ColumnKeyWith - ColumnValueWith
+        ColumnKeyWidth = GridDB.Columns(0).Width
+        ColumnValueWidth = GridDB.Columns(1).Width
+        ColumnsStartSize = ColumnKeyWidth + ColumnValueWidth
+        ColumnOtherWidth = GridDB.Width - ColumnKeyWidth - ColumnValueWidth
     End Sub
 
     Private Sub FrmAdmin_ResizeBegin(sender As Object, e As EventArgs) Handles Me.ResizeBegin
@@ -155,9 +155,9 @@ Public Class FrmAdmin
             ' A resize without ResizeBegin (maximize, restore) counts as a whole resize of its own.
             Dim singleResize As Boolean = Not FormResizing
             FormResizing = True
-            Dim calculationBase As Single = GridDB.Width - ColumnOtherWith
-            GridDB.Columns(0).Width = CInt(calculationBase / ColumnsStartSize * ColumnKeyWith)
-            GridDB.Columns(1).Width = CInt(calculationBase / ColumnsStartSize * ColumnValueWith)
+            Dim calculationBase As Single = GridDB.Width - ColumnOtherWidth
+            GridDB.Columns(0).Width = CInt(calculationBase / ColumnsStartSize * ColumnKeyWidth)
+            GridDB.Columns(1).Width = CInt(calculationBase / ColumnsStartSize * ColumnValueWidth)
             If singleResize Then FrmAdmin_ResizeEnd(sender, e)
         End If
     End Sub
