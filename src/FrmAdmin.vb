@@ -42,7 +42,7 @@ Public Class FrmAdmin
     End Sub
 
     Private Sub CmdLoad_Click(sender As Object, e As EventArgs) Handles CmdLoad.Click
-        Dim a As String = ""
+        Dim jsonData As String = ""
         ' Rows are cleared before the download, so a failed load leaves the grid empty.
         GridDB.Rows.Clear()
         Dim client As New WebClient
@@ -50,7 +50,7 @@ Public Class FrmAdmin
 
         ' Get json data from server
         Try
-            a = client.DownloadString("http://" & ServiceHost & ":" & ServicePort & "/getall")
+            jsonData = client.DownloadString("http://" & ServiceHost & ":" & ServicePort & "/getall")
         Catch ex As Exception
             MsgBoxEx("Der CalmevioTinyWebDB-Service hat nicht korrkt geantwortet:" & vbCrLf & ex.Message, MsgTypes.Error, Nothing, ButtonList.OkOnly, DefaultButtons.Button1, SoundTypes.None, Nothing, True)
             Return
@@ -59,7 +59,7 @@ Public Class FrmAdmin
         End Try
 
         ' SortedDictionary lists the rows in key order.
-        Dim Data = JsonConvert.DeserializeObject(Of SortedDictionary(Of String, String))(a)
+        Dim Data = JsonConvert.DeserializeObject(Of SortedDictionary(Of String, String))(jsonData)
         For Each Key In Data.Keys
             AddRow(Key, Data(Key))
         Next
